@@ -43,6 +43,7 @@ Public Class frmMain
 
         ' Fill runs even when Execute reported an error, so the grid shows whatever COUNTRY holds
         ' after the attempt.
+        DsCountry1.COUNTRY.Clear()
         OleDbDataAdapter1.Fill(DsCountry1.COUNTRY)
 
         If pr.LastErrorMessage = "" Then
