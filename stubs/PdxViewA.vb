@@ -91,14 +91,14 @@ Namespace Global.PdxViewA
             Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        Private Shared Function Names(table As DataTable) As String
-            Return String.Join(", ", From column As DataColumn In table.Columns Select column.ColumnName)
+        Private Shared Function Names(table As DataTable, delimiter As String) As String
+            Return String.Join(delimiter, From column As DataColumn In table.Columns Select column.ColumnName)
         End Function
 
         Public Sub SaveToCSV(fileName As String, delimiter As String, quote As String, header As Integer)
             Dim table = Read()
             Dim lines As New List(Of String)
-            If header = 1 Then lines.Add(Names(table).Replace(", ", delimiter))
+            If header = 1 Then lines.Add(Names(table, delimiter))
             For Each row As DataRow In table.Rows
                 lines.Add(String.Join(delimiter, From value In row.ItemArray Select Literal(value, quote, "")))
             Next
@@ -112,7 +112,7 @@ Namespace Global.PdxViewA
                 Select column.ColumnName & " " & If(column.DataType Is GetType(String),
                     "VARCHAR(" & column.MaxLength & ")", SqlTypes(column.DataType))) & ");"}
             For Each row As DataRow In table.Rows
-                lines.Add("INSERT INTO " & tableName & " (" & Names(table) & ") VALUES (" &
+                lines.Add("INSERT INTO " & tableName & " (" & Names(table, ", ") & ") VALUES (" &
                     String.Join(", ", From value In row.ItemArray Select Literal(value, "'", "NULL")) & ");")
             Next
             File.WriteAllLines(fileName, lines)
@@ -134,7 +134,7 @@ Namespace Global.PdxViewA
                 Dim table = Read()
                 Dim keys = UniqueFields.Split(","c, ";"c).Select(Function(key) key.Trim()).ToArray()
                 Dim where = " WHERE " & String.Join(" AND ", From key In keys Select key & " = ?")
-                Dim insert = "INSERT INTO " & TargetSQL & " (" & Names(table) & ") VALUES (" &
+                Dim insert = "INSERT INTO " & TargetSQL & " (" & Names(table, ", ") & ") VALUES (" &
                     String.Join(", ", From column As DataColumn In table.Columns Select "?") & ")"
                 Dim update = "UPDATE " & TargetSQL & " SET " &
                     String.Join(", ", From column As DataColumn In table.Columns Select column.ColumnName & " = ?") & where
