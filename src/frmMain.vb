@@ -61,8 +61,12 @@ Public Class frmMain
         pr.FileName = System.Windows.Forms.Application.StartupPath + "\\country.db"
         pr.SaveToCSV(System.Windows.Forms.Application.StartupPath + "\\country.csv", ",", "'", 1)
 
-        MessageBox.Show("Data succesfully converted to CSV-file (" + _
-            Application.StartupPath + "\\country.csv)")
+        If pr.LastErrorMessage = "" Then
+            MessageBox.Show("Data succesfully converted to CSV-file (" + _
+                Application.StartupPath + "\\country.csv)")
+        Else
+            MessageBox.Show(pr.LastErrorMessage)
+        End If
 
     End Sub
 
@@ -73,8 +77,12 @@ Public Class frmMain
         pr.FileName = System.Windows.Forms.Application.StartupPath + "\\country.db"
         pr.SaveToSQL(System.Windows.Forms.Application.StartupPath + "\\country.sql", "COUNTRY")
 
-        MessageBox.Show("Data succesfully converted to SQL-file (" + _
-            Application.StartupPath + "\\country.sql)")
+        If pr.LastErrorMessage = "" Then
+            MessageBox.Show("Data succesfully converted to SQL-file (" + _
+                Application.StartupPath + "\\country.sql)")
+        Else
+            MessageBox.Show(pr.LastErrorMessage)
+        End If
 
     End Sub
 

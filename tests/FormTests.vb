@@ -12,17 +12,21 @@ Public Class FormTests
         Return form
     End Function
 
-    Private Shared Sub Press(form As frmMain, button As Button)
+    ' Presses the button and gives back the text of the message box that follows (Mono's msgbox_text).
+    Private Shared Function Press(form As frmMain, button As Button) As String
+        Dim message = ""
         Using closer As New Timer With {.Interval = 100}
             AddHandler closer.Tick, Sub()
                                         For Each other In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToArray()
+                                            message = other.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(other)
                                             other.Close()
                                         Next
                                     End Sub
             closer.Start()
             button.PerformClick()
         End Using
-    End Sub
+        Return message
+    End Function
 
     ' Empties COUNTRY in test.mdb, then adds the rows given as "Name/Capital".
     Private Shared Sub Prepare(ParamArray rows As String())
@@ -115,6 +119,20 @@ Public Class FormTests
             Using form = Shown()
                 Press(form, form.btnLoadParadox)
                 Assert.Equal("Atlantis/Poseidonia", Grid(form))
+            End Using
+        Finally
+            File.Move("country.away", "country.db")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveWithoutTheTableShowsTheReadersError()
+        File.Move("country.db", "country.away")
+        Try
+            Using form = Shown()
+                For Each button In {form.btnSaveToCSV, form.btnSaveToSQL}
+                    Assert.StartsWith("Cannot open the Paradox table", Press(form, button))
+                Next
             End Using
         Finally
             File.Move("country.away", "country.db")
