@@ -95,38 +95,40 @@ Namespace Global.PdxViewA
             Return String.Join(delimiter, From column As DataColumn In table.Columns Select column.ColumnName)
         End Function
 
-        ' Writes the records to fileName; a failure is reported in LastErrorMessage, as Execute does.
-        Public Sub SaveToCSV(fileName As String, delimiter As String, quote As String, header As Integer)
+        ' Writes the lines made from the table to fileName; a failure is reported in LastErrorMessage, as
+        ' Execute does.
+        Private Sub Save(fileName As String, toLines As Func(Of DataTable, IEnumerable(Of String)))
             LastErrorMessage = ""
             Try
-                Dim table = Read()
-                Dim lines As New List(Of String)
-                If header = 1 Then lines.Add(Names(table, delimiter))
-                For Each row As DataRow In table.Rows
-                    lines.Add(String.Join(delimiter, From value In row.ItemArray Select Literal(value, quote, "")))
-                Next
-                File.WriteAllLines(fileName, lines)
+                File.WriteAllLines(fileName, toLines(Read()))
             Catch ex As Exception
                 LastErrorMessage = ex.Message
             End Try
         End Sub
 
+        Public Sub SaveToCSV(fileName As String, delimiter As String, quote As String, header As Integer)
+            Save(fileName, Function(table)
+                               Dim lines As New List(Of String)
+                               If header = 1 Then lines.Add(Names(table, delimiter))
+                               For Each row As DataRow In table.Rows
+                                   lines.Add(String.Join(delimiter, From value In row.ItemArray Select Literal(value, quote, "")))
+                               Next
+                               Return lines
+                           End Function)
+        End Sub
+
         Public Sub SaveToSQL(fileName As String, tableName As String)
-            LastErrorMessage = ""
-            Try
-                Dim table = Read()
-                Dim lines As New List(Of String) From {"CREATE TABLE " & tableName & " (" & String.Join(", ",
-                    From column As DataColumn In table.Columns
-                    Select column.ColumnName & " " & If(column.DataType Is GetType(String),
-                        "VARCHAR(" & column.MaxLength & ")", SqlTypes(column.DataType))) & ");"}
-                For Each row As DataRow In table.Rows
-                    lines.Add("INSERT INTO " & tableName & " (" & Names(table, ", ") & ") VALUES (" &
-                        String.Join(", ", From value In row.ItemArray Select Literal(value, "'", "NULL")) & ");")
-                Next
-                File.WriteAllLines(fileName, lines)
-            Catch ex As Exception
-                LastErrorMessage = ex.Message
-            End Try
+            Save(fileName, Function(table)
+                               Dim lines As New List(Of String) From {"CREATE TABLE " & tableName & " (" & String.Join(", ",
+                                   From column As DataColumn In table.Columns
+                                   Select column.ColumnName & " " & If(column.DataType Is GetType(String),
+                                       "VARCHAR(" & column.MaxLength & ")", SqlTypes(column.DataType))) & ");"}
+                               For Each row As DataRow In table.Rows
+                                   lines.Add("INSERT INTO " & tableName & " (" & Names(table, ", ") & ") VALUES (" &
+                                       String.Join(", ", From value In row.ItemArray Select Literal(value, "'", "NULL")) & ");")
+                               Next
+                               Return lines
+                           End Function)
         End Sub
 
         Private Function Command(connection As OleDbConnection, sql As String, values As IEnumerable(Of Object)) As OleDbCommand
